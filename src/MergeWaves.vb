@@ -13,7 +13,7 @@
     '読み込み開始日時
     <NonSerialized()> Private m_WorkStartDate As Date
 
-    Public ReadOnly Property MergeWaveList() As List(Of MergeWave)
+    Public ReadOnly Property Waves() As List(Of MergeWave)
         Get
             Return CType(m_MergeWaves, List(Of MergeWave))
         End Get
@@ -96,9 +96,9 @@
         If other Is Nothing Then Return False
 
         '波形ファイル情報の比較
-        If m_MergeWaves.Count <> other.MergeWaveList.Count Then Return False
+        If m_MergeWaves.Count <> other.Waves.Count Then Return False
         For i As Integer = 0 To m_MergeWaves.Count - 1
-            If m_MergeWaves(i).Equals(other.MergeWaveList(i)) = False Then Return False
+            If m_MergeWaves(i).Equals(other.Waves(i)) = False Then Return False
         Next
 
         '読み込み対象のチャンネル一覧
@@ -120,9 +120,9 @@
         Dim other As MergeWaves = CType(obj, MergeWaves)
 
         '波形ファイル情報の比較
-        If m_MergeWaves.Count <> other.MergeWaveList.Count Then Return False
+        If m_MergeWaves.Count <> other.Waves.Count Then Return False
         For i As Integer = 0 To m_MergeWaves.Count - 1
-            If m_MergeWaves(i).Equals(other.MergeWaveList(i)) = False Then Return False
+            If m_MergeWaves(i).Equals(other.Waves(i)) = False Then Return False
         Next
 
         '読み込み対象のチャンネル一覧
@@ -160,9 +160,9 @@
         ' streams are shared with this object. WorkStartDate stays at its default.
         Dim MW As New MergeWaves
         With MW
-            .MergeWaveList.Clear()
+            .Waves.Clear()
             For Each tMW As MergeWave In m_MergeWaves
-                .MergeWaveList.Add(tMW)
+                .Waves.Add(tMW)
             Next
             .Ches.Clear()
             For Each tCH As Integer In m_Ches

@@ -65,6 +65,56 @@ Public Class frmStartDate
 
     End Sub
 
+    ''' <summary>
+    ''' Reads the dialog back into the fields. A date that does not exist, a start outside
+    ''' m_StartDate to m_EndDate, a length of zero or over m_DivisionTime, a count that is not a
+    ''' whole number of 0 or more, or a part over 4 GB keeps the dialog open.
+    ''' </summary>
+    Private Sub btnOk_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim skipStartDate As Date
+        Dim oneFileTime As TimeSpan
+        Dim createFileMaxNum As Integer
+
+        If cmbStartDD.SelectedIndex + 1 > Date.DaysInMonth(cmbStartYYYY.SelectedIndex + 1995, cmbStartMM.SelectedIndex + 1) Then
+            MsgBox("存在しない日付です.", MsgBoxStyle.Critical)
+            cmbStartDD.Focus()
+            Exit Sub
+        End If
+        skipStartDate = New DateTime(cmbStartYYYY.SelectedIndex + 1995, cmbStartMM.SelectedIndex + 1, cmbStartDD.SelectedIndex + 1, cmbStartHH.SelectedIndex, cmbStartNN.SelectedIndex, cmbStartSS.SelectedIndex)
+        If skipStartDate < m_StartDate OrElse skipStartDate >= m_EndDate Then
+            MsgBox("抽出開始時間は開始時間から波形の終わりまでの間を指定してください.", MsgBoxStyle.Critical)
+            cmbStartYYYY.Focus()
+            Exit Sub
+        End If
+
+        oneFileTime = New TimeSpan(cmbHH.SelectedIndex, cmbMM.SelectedIndex, cmbSS.SelectedIndex)
+        If oneFileTime <= TimeSpan.Zero OrElse oneFileTime > m_DivisionTime Then
+            MsgBox("１抽出ファイル時間長は0より長く、分割時間以内を指定してください.", MsgBoxStyle.Critical)
+            cmbHH.Focus()
+            Exit Sub
+        End If
+
+        If Not Integer.TryParse(txtMaxFileNum.Text, createFileMaxNum) OrElse createFileMaxNum < 0 Then
+            MsgBox("最大作成ファイル数は0以上の整数を入力してください.", MsgBoxStyle.Critical)
+            txtMaxFileNum.SelectAll()
+            txtMaxFileNum.Focus()
+            Exit Sub
+        End If
+
+        If CULng(m_BlockAlign * CULng(Fix(oneFileTime.TotalSeconds * m_Hz)) + 36) > UInt32.MaxValue Then
+            MsgBox("Waveファイルの最大サイズ（4GB）を超えてしまいます." _
+                   , MsgBoxStyle.Critical)
+            cmbHH.Focus()
+            Exit Sub
+        End If
+
+        m_SkipStartDate = skipStartDate
+        m_OneFileTime = oneFileTime
+        m_CreateFileMaxNum = createFileMaxNum
+        DialogResult = DialogResult.OK
+        Close()
+    End Sub
+
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         DialogResult = DialogResult.Cancel
         Close()

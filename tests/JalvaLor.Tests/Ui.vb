@@ -1,0 +1,112 @@
+''' <summary>
+''' Runs the tests on one UI thread, as the program has one, and answers in order the modal
+''' dialogs that the program opens: message boxes, file dialogs and the program's own dialogs.
+''' </summary>
+Friend Module Ui
+    Private ReadOnly Answers As New Queue(Of Action(Of Form))
+    Private ReadOnly Seen As New List(Of Form)
+    Private Unanswered As String
+    ''' <summary>
+    ''' A hidden form on the UI thread that takes the test bodies.
+    ''' </summary>
+    Private UiThreadForm As Form
+    ''' <summary>
+    ''' The text of every message box shown, in order.
+    ''' </summary>
+    Friend ReadOnly Messages As New List(Of String)
+
+    Friend Sub Run(ByVal body As Action)
+        Dim failure As Exception = Nothing
+        If UiThreadForm Is Nothing Then
+            Dim ready As New Threading.ManualResetEvent(False)
+            Dim thread As New Threading.Thread(
+                Sub()
+                    UiThreadForm = New Form
+                    UiThreadForm.Handle.ToString()
+                    Dim timer As New Timer With {.Interval = 20}
+                    AddHandler timer.Tick, AddressOf Answer
+                    timer.Start()
+                    ready.Set()
+                    Application.Run()
+                End Sub)
+            thread.IsBackground = True
+            thread.SetApartmentState(Threading.ApartmentState.STA)
+            thread.Start()
+            ready.WaitOne()
+        End If
+        Answers.Clear()
+        Seen.Clear()
+        Messages.Clear()
+        Unanswered = Nothing
+        UiThreadForm.Invoke(New Action(
+            Sub()
+                Try
+                    body()
+                Catch ex As Exception
+                    failure = ex
+                End Try
+            End Sub))
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+        Assert.Null(Unanswered)
+        Assert.Empty(Answers)
+    End Sub
+
+    ''' <summary>
+    ''' Queues the answers to the next modal dialogs.
+    ''' </summary>
+    Friend Sub Expect(ByVal ParamArray answerList As Action(Of Form)())
+        For Each a As Action(Of Form) In answerList
+            Answers.Enqueue(a)
+        Next
+    End Sub
+
+    Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms
+            If f.Modal AndAlso f.Visible AndAlso Not Seen.Contains(f) Then
+                Seen.Add(f)
+                Dim field As Reflection.FieldInfo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                If field IsNot Nothing Then Messages.Add(CStr(field.GetValue(f)))
+                If Answers.Count = 0 Then
+                    Unanswered = "unexpected dialog: " & If(field IsNot Nothing, Messages.Last, f.Text)
+                    f.BeginInvoke(New Action(AddressOf f.Close))
+                Else
+                    Dim act As Action(Of Form) = Answers.Dequeue
+                    f.BeginInvoke(New Action(Sub() act(f)))
+                End If
+                Exit For
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Presses the button with this text (a message box's "OK", "Yes", "No").
+    ''' </summary>
+    Friend Function Press(ByVal text As String) As Action(Of Form)
+        Return Sub(f) f.Controls.OfType(Of Button).First(Function(b) b.Text = text).PerformClick()
+    End Function
+
+    Friend ReadOnly Ok As Action(Of Form) = Press("OK")
+
+    ''' <summary>
+    ''' Types a file name into an open or save dialog and accepts it.
+    ''' </summary>
+    Friend Function FileName(ByVal path As String) As Action(Of Form)
+        Return Sub(f)
+                   f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = path
+                   CType(f.AcceptButton, Button).PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>
+    ''' Acts on one of the program's own dialogs.
+    ''' </summary>
+    Friend Function Dialog(Of T As Form)(ByVal act As Action(Of T)) As Action(Of Form)
+        Return Sub(f) act(DirectCast(f, T))
+    End Function
+
+    ''' <summary>
+    ''' Lets a dialog run by itself (frmCancel).
+    ''' </summary>
+    Friend ReadOnly Wait As Action(Of Form) = Sub(f)
+                                              End Sub
+End Module
