@@ -1,3 +1,5 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs the tests on one UI thread, as the program has one, and answers in order the modal
 ''' dialogs that the program opens: message boxes, file dialogs and the program's own dialogs.
@@ -6,6 +8,10 @@ Friend Module Ui
     Private ReadOnly Answers As New Queue(Of Action(Of Form))
     Private ReadOnly Seen As New List(Of Form)
     Private Unanswered As String
+    ''' <summary>
+    ''' The first exception of the test body or of an answer.
+    ''' </summary>
+    Private Failure As Exception
     ''' <summary>
     ''' A hidden form on the UI thread that takes the test bodies.
     ''' </summary>
@@ -16,7 +22,6 @@ Friend Module Ui
     Friend ReadOnly Messages As New List(Of String)
 
     Friend Sub Run(ByVal body As Action)
-        Dim failure As Exception = Nothing
         If UiThreadForm Is Nothing Then
             Dim ready As New Threading.ManualResetEvent(False)
             Dim thread As New Threading.Thread(
@@ -38,17 +43,23 @@ Friend Module Ui
         Seen.Clear()
         Messages.Clear()
         Unanswered = Nothing
-        UiThreadForm.Invoke(New Action(
-            Sub()
-                Try
-                    body()
-                Catch ex As Exception
-                    failure = ex
-                End Try
-            End Sub))
-        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+        Failure = Nothing
+        UiThreadForm.Invoke(New Action(Sub() Catching(body, Nothing)))
+        If Failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(Failure).Throw()
         Assert.Null(Unanswered)
         Assert.Empty(Answers)
+    End Sub
+
+    ''' <summary>
+    ''' Runs act, keeping its exception; a dialog whose answer failed is closed.
+    ''' </summary>
+    Private Sub Catching(ByVal act As Action, ByVal dialogForm As Form)
+        Try
+            act()
+        Catch ex As Exception
+            If Failure Is Nothing Then Failure = ex
+            If dialogForm IsNot Nothing Then dialogForm.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -71,7 +82,7 @@ Friend Module Ui
                     f.BeginInvoke(New Action(AddressOf f.Close))
                 Else
                     Dim act As Action(Of Form) = Answers.Dequeue
-                    f.BeginInvoke(New Action(Sub() act(f)))
+                    f.BeginInvoke(New Action(Sub() Catching(Sub() act(f), f)))
                 End If
                 Exit For
             End If
