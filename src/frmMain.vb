@@ -108,7 +108,7 @@ Public Class frmMain
             cmbDivisionMM.Items.Add(L1.ToString)
             cmbDivisionSS.Items.Add(L1.ToString)
         Next
-        cmbDivisionHH.SelectedIndex = g_Preserve.DivisionTime.Hours
+        cmbDivisionHH.SelectedIndex = g_Preserve.DivisionTime.Days * 24 + g_Preserve.DivisionTime.Hours
         cmbDivisionMM.SelectedIndex = g_Preserve.DivisionTime.Minutes
         cmbDivisionSS.SelectedIndex = g_Preserve.DivisionTime.Seconds
 
@@ -1370,7 +1370,7 @@ Public Class frmMain
                     cmbStartHH.SelectedIndex = g_Preserve.StartDate.Hour
                     cmbStartNN.SelectedIndex = g_Preserve.StartDate.Minute
                     cmbStartSS.SelectedIndex = g_Preserve.StartDate.Second
-                    cmbDivisionHH.SelectedIndex = g_Preserve.DivisionTime.Hours
+                    cmbDivisionHH.SelectedIndex = g_Preserve.DivisionTime.Days * 24 + g_Preserve.DivisionTime.Hours
                     cmbDivisionMM.SelectedIndex = g_Preserve.DivisionTime.Minutes
                     cmbDivisionSS.SelectedIndex = g_Preserve.DivisionTime.Seconds
                     ' Writing "0" first makes the next assignment a real change even when the

@@ -6,7 +6,11 @@
 ''' </summary>
 Friend Module Ui
     Private ReadOnly Answers As New Queue(Of Action(Of Form))
+    ''' <summary>
+    ''' Every dialog answered, and those still showing: a file dialog shows its form again.
+    ''' </summary>
     Private ReadOnly Seen As New List(Of Form)
+    Private ReadOnly Showing As New List(Of Form)
     Private Unanswered As String
     ''' <summary>
     ''' The first exception of the test body or of an answer.
@@ -41,10 +45,18 @@ Friend Module Ui
         End If
         Answers.Clear()
         Seen.Clear()
+        Showing.Clear()
         Messages.Clear()
         Unanswered = Nothing
         Failure = Nothing
-        UiThreadForm.Invoke(New Action(Sub() Catching(body, Nothing)))
+        'The dialogs are disposed here: finalized on unloading, they fail in Mono.
+        Dim done As IAsyncResult = UiThreadForm.BeginInvoke(New Action(Sub()
+                                                                           Catching(body, Nothing)
+                                                                           Seen.ForEach(Sub(f) f.Dispose())
+                                                                       End Sub))
+        If Not done.AsyncWaitHandle.WaitOne(TimeSpan.FromMinutes(1)) Then
+            Throw New TimeoutException("dialogs: " & String.Join(", ", Seen.Select(Function(f) f.Text)) & "; messages: " & String.Join(", ", Messages))
+        End If
         If Failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(Failure).Throw()
         Assert.Null(Unanswered)
         Assert.Empty(Answers)
@@ -72,8 +84,10 @@ Friend Module Ui
     End Sub
 
     Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs)
+        Showing.RemoveAll(Function(f) Not f.Visible)
         For Each f As Form In Application.OpenForms
-            If f.Modal AndAlso f.Visible AndAlso Not Seen.Contains(f) Then
+            If f.Modal AndAlso f.Visible AndAlso Not Showing.Contains(f) Then
+                Showing.Add(f)
                 Seen.Add(f)
                 Dim field As Reflection.FieldInfo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
                 If field IsNot Nothing Then Messages.Add(CStr(field.GetValue(f)))
