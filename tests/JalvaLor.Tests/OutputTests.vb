@@ -100,4 +100,78 @@ Public Class OutputTests
         AssertPart(Path.Combine(folder, "cut-0002.wav"), 3 * Hz, Hz)
         Assert.False(File.Exists(Path.Combine(folder, "cut-0003.wav")))
     End Sub
+
+    <Fact>
+    Public Sub OutputChecksRefuseWithTheirMessageAndWriteNothing()
+        Dim folder As String = NewFolder()
+        Dim good As String = WriteWav(Path.Combine(folder, "a.wav"), 2, Hz, New Short(15) {})
+        Dim other As String = WriteWav(Path.Combine(folder, "b.wav"), 2, 2 * Hz, New Short(15) {})
+        Dim text As String = Path.Combine(folder, "c.wav")
+        File.WriteAllText(text, "this is no wave file")
+        'Headers that promise 4 GB of data
+        Dim huge As String() = {"d.wav", "e.wav"}.Select(Function(n) WriteWav(Path.Combine(folder, n), 2, 44100, {})).ToArray
+        For Each f As String In huge
+            Using fs As FileStream = File.OpenWrite(f)
+                fs.Position = 40
+                fs.Write(BitConverter.GetBytes(&HFFFFFF00UI), 0, 4)
+            End Using
+        Next
+        Ui.Run(Sub()
+                   Dim frm As frmMain = StartMain()
+                   DropFiles(frm, good, text)
+                   Ui.Expect(Ui.Ok)
+                   frm.btnOk.PerformClick()
+                   Assert.Equal(1, frm.lstPath.SelectedIndex)
+
+                   frm.btnDelete.PerformClick()
+                   DropFiles(frm, other)
+                   Ui.Expect(Ui.Ok)
+                   frm.btnOk.PerformClick()
+                   Assert.Equal(1, frm.lstPath.SelectedIndex)
+
+                   frm.lstPath.SetSelected(0, True)
+                   frm.btnDelete.PerformClick()
+                   frm.txtSameTimeWaveNum.Text = "2"
+                   DropFiles(frm, huge(0))
+                   frm.cmbSameTimeWaveIndex.SelectedIndex = 1
+                   DropFiles(frm, huge(1))
+                   frm.cmbDivisionHH.SelectedIndex = 24
+                   Ui.Expect(Ui.Ok)
+                   frm.btnOk.PerformClick()
+                   frm.Close()
+               End Sub)
+        Assert.Equal({"Waveファイルの情報が取得できませんでした.", "Waveファイルの形式が一致しませんでした.", "Waveファイルの最大サイズ（4GB）を超えてしまいます."}, Ui.Messages)
+        Assert.Equal(5, Directory.GetFiles(folder).Length)
+    End Sub
+
+    <Fact>
+    Public Sub ExtractionDialogRefusesValuesOutsideItsRules()
+        Dim folder As String = NewFolder()
+        Ui.Run(Sub()
+                   Dim frm As frmMain = SetUpSeries(folder)
+                   Ui.Expect(Ui.Dialog(Of frmStartDate)(Sub(d)
+                                                            d.cmbStartYYYY.SelectedIndex -= 1
+                                                            d.btnOk.PerformClick()
+                                                            d.cmbStartYYYY.SelectedIndex += 1
+                                                            Dim month As Integer = d.cmbStartMM.SelectedIndex
+                                                            Dim day As Integer = d.cmbStartDD.SelectedIndex
+                                                            d.cmbStartMM.SelectedIndex = 1
+                                                            d.cmbStartDD.SelectedIndex = 30
+                                                            d.btnOk.PerformClick()
+                                                            d.cmbStartMM.SelectedIndex = month
+                                                            d.cmbStartDD.SelectedIndex = day
+                                                            d.cmbSS.SelectedIndex = 3
+                                                            d.btnOk.PerformClick()
+                                                            d.cmbSS.SelectedIndex = 1
+                                                            d.txtMaxFileNum.Text = "abc"
+                                                            d.btnOk.PerformClick()
+                                                            d.btnCancel.PerformClick()
+                                                        End Sub), Ui.Ok, Ui.Ok, Ui.Ok, Ui.Ok)
+                   frm.btnArea.PerformClick()
+                   frm.Close()
+               End Sub)
+        Assert.Equal({"抽出開始時間は開始時間から波形の終わりまでの間を指定してください.", "存在しない日付です.",
+                      "１抽出ファイル時間長は0より長く、分割時間以内を指定してください.", "最大作成ファイル数は0以上の整数を入力してください."}, Ui.Messages)
+        Assert.Equal(3, Directory.GetFiles(folder).Length)
+    End Sub
 End Class
