@@ -34,7 +34,7 @@ Partial Class frmHelp
         Me.txtHelp.Location = New System.Drawing.Point(12, 12)
         Me.txtHelp.Name = "txtHelp"
         Me.txtHelp.Size = New System.Drawing.Size(460, 310)
-        Me.txtHelp.TabIndex = 0
+        Me.txtHelp.TabIndex = 1
         '
         'btnClose
         '
@@ -42,7 +42,7 @@ Partial Class frmHelp
         Me.btnClose.Location = New System.Drawing.Point(383, 330)
         Me.btnClose.Name = "btnClose"
         Me.btnClose.Size = New System.Drawing.Size(89, 23)
-        Me.btnClose.TabIndex = 1
+        Me.btnClose.TabIndex = 0
         Me.btnClose.Text = "閉じる"
         Me.btnClose.UseVisualStyleBackColor = True
         '
@@ -50,6 +50,7 @@ Partial Class frmHelp
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.btnClose
         Me.ClientSize = New System.Drawing.Size(484, 365)
         Me.Controls.Add(Me.btnClose)
         Me.Controls.Add(Me.txtHelp)
