@@ -5,7 +5,7 @@
 Public Class OutputTests
     Private Const Hz As Integer = 8000
 
-    'Series 1: A (stereo, 1 s), 1 s of silence, B (stereo, 2.5 s), channels "2, 1".
+    'Series 1: A (stereo, 1 s), 1 s of silence, B (stereo, 3.5 s), channels "2, 1".
     'Series 2: C (mono, 1.8 s), all channels.
     Private Shared Function A(ByVal ch As Integer, ByVal i As Integer) As Short
         Return CShort(If(ch = 1, 1, -1) * (i Mod 1000 + 1))
@@ -30,7 +30,7 @@ Public Class OutputTests
     Private Shared Function SetUpSeries(ByVal folder As String) As frmMain
         Dim frm As frmMain = StartMain()
         Dim fileA As String = WriteWav(Path.Combine(folder, "a.wav"), 2, Hz, Samples(2, Hz, AddressOf A))
-        Dim fileB As String = WriteWav(Path.Combine(folder, "b.wav"), 2, Hz, Samples(2, 20000, AddressOf B))
+        Dim fileB As String = WriteWav(Path.Combine(folder, "b.wav"), 2, Hz, Samples(2, 28000, AddressOf B))
         Dim fileC As String = WriteWav(Path.Combine(folder, "c.wav"), 1, Hz, Samples(1, 14400, Function(ch, i) C(i)))
         frm.txtSameTimeWaveNum.Text = "2"
         DropFiles(frm, fileA)
@@ -76,7 +76,7 @@ Public Class OutputTests
         Assert.Equal("Waveファイルの作成が終了しました.", Ui.Messages.Last)
         AssertPart(Path.Combine(folder, "out-0001.wav"), 0, 2 * Hz)
         AssertPart(Path.Combine(folder, "out-0002.wav"), 2 * Hz, 2 * Hz)
-        AssertPart(Path.Combine(folder, "out-0003.wav"), 4 * Hz, Hz \ 2)
+        AssertPart(Path.Combine(folder, "out-0003.wav"), 4 * Hz, 3 * Hz \ 2)
         Assert.False(File.Exists(Path.Combine(folder, "out-0004.wav")))
     End Sub
 
