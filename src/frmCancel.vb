@@ -47,7 +47,7 @@ Public Class frmCancel
                 FileNo += 1
                 FileSamples = Math.Min(OneFileSamples, MaxSamples - Position)
                 Using fs As New IO.FileStream(BaseName & Format(FileNo, "-0000") & ".wav", IO.FileMode.Create, IO.FileAccess.Write)
-                    WriteHeader(fs, FirstWave, AllChNum, CUInt(FileSamples * BlockAlign))
+                    WriteHeader(fs, FirstWave, AllChNum, BlockAlign, CUInt(FileSamples * BlockAlign))
                     DoneSamples = 0
                     Do While DoneSamples < FileSamples
                         If bgwWrite.CancellationPending Then
@@ -91,10 +91,9 @@ Public Class frmCancel
     ''' <summary>
     ''' 44バイトのWaveヘッダ(RIFF、16バイトの"fmt "、"data")
     ''' </summary>
-    Private Sub WriteHeader(ByVal fs As IO.Stream, ByVal waveInfo As MergeWave, ByVal chNum As Integer, ByVal dataSize As UInteger)
+    Private Sub WriteHeader(ByVal fs As IO.Stream, ByVal waveInfo As MergeWave, ByVal chNum As Integer, ByVal blockAlign As Integer, ByVal dataSize As UInteger)
         Dim writer As New IO.BinaryWriter(fs)
         Dim ascii As System.Text.Encoding = System.Text.Encoding.ASCII
-        Dim blockAlign As Integer = chNum * (waveInfo.Bit \ 8)
         writer.Write(ascii.GetBytes("RIFF"))
         writer.Write(dataSize + 36UI)
         writer.Write(ascii.GetBytes("WAVEfmt "))
