@@ -200,7 +200,7 @@
             m_Bit = mw.Bit
             ' For example, 00, 01 and 30 at characters 5-6, 8-9 and 11-12 give 90 seconds,
             ' which is 3,969,000 samples at 44100 Hz.
-            m_SampleNum = (Integer.Parse(Mid(m_FullPath, 5, 2)) * 3600 + Integer.Parse(Mid(m_FullPath, 8, 2)) * 60 + Integer.Parse(Mid(m_FullPath, 11, 2))) * m_Hz
+            m_SampleNum = CLng(Integer.Parse(Mid(m_FullPath, 5, 2)) * 3600 + Integer.Parse(Mid(m_FullPath, 8, 2)) * 60 + Integer.Parse(Mid(m_FullPath, 11, 2))) * m_Hz
             m_ValidBitsPerSample = mw.ValidBitsPerSample
             m_PositionByte = 0
             m_RemainSamples = m_SampleNum
@@ -321,6 +321,7 @@
                 If m_SampleNum = m_RemainSamples Then
                     ' The file is opened only while nothing has been consumed, and later calls
                     ' reuse m_fs.
+                    CloseWaveFile()
                     m_fs = New System.IO.FileStream(m_FullPath, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
                 End If
 

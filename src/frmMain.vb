@@ -665,6 +665,11 @@ Public Class frmMain
         Next
 
         '開始時間、分割時間取得
+        If cmbStartDD.SelectedIndex + 1 > Date.DaysInMonth(cmbStartYYYY.SelectedIndex + 1995, cmbStartMM.SelectedIndex + 1) Then
+            MsgBox("存在しない日付です.", MsgBoxStyle.Critical)
+            cmbStartDD.Focus()
+            Exit Sub
+        End If
         g_Preserve.StartDate = New DateTime(cmbStartYYYY.SelectedIndex + 1995, cmbStartMM.SelectedIndex + 1, cmbStartDD.SelectedIndex + 1, cmbStartHH.SelectedIndex, cmbStartNN.SelectedIndex, cmbStartSS.SelectedIndex)
         '一旦はスキップ開始時間と開始時間を同じ時間にする
         g_Preserve.SkipStartDate = g_Preserve.StartDate
@@ -730,10 +735,10 @@ Public Class frmMain
         '各データ同じMergeWavesesIndexのファイルの形式が同じか調べる
         stpInfo = g_Preserve(0).GetFirstMergeWaveInfo()
 
-        ' Third pass: entries from the second onward in every series are checked against the first
+        ' Third pass: every entry of every series is checked against the first
         ' file of series 1, so all series share one format.
         For L1 = 1 To g_Preserve.MergeWavesesCount
-            For L2 = 2 To g_Preserve(L1 - 1).Waves.Count
+            For L2 = 1 To g_Preserve(L1 - 1).Waves.Count
                 With g_Preserve(L1 - 1).Waves.Item(L2 - 1)
                     If .CheckWaveInfoBySide(stpInfo) = False Then
                         MsgBox("他の時系列データのWaveファイルと形式が一致しませんでした." _
@@ -874,7 +879,7 @@ Public Class frmMain
             MsgBox("一覧にWaveファイルが指定されていません." _
                    , MsgBoxStyle.Critical)
             Me.cmbSameTimeWaveIndex.SelectedIndex = -1
-            Me.cmbSameTimeWaveIndex.SelectedIndex = 0
+            Me.cmbSameTimeWaveIndex.SelectedIndex = NowIndex
             Exit Sub
         End If
         'WavFomatの情報ゲット（サンプル数を得る為）
@@ -882,7 +887,7 @@ Public Class frmMain
             MsgBox("Waveファイルの情報が取得できませんでした." _
                    , MsgBoxStyle.Critical)
             Me.cmbSameTimeWaveIndex.SelectedIndex = -1
-            Me.cmbSameTimeWaveIndex.SelectedIndex = 0
+            Me.cmbSameTimeWaveIndex.SelectedIndex = NowIndex
             Exit Sub
         End If
         'startTimeはWavファイルの変更日時
@@ -982,6 +987,11 @@ Public Class frmMain
 
 
         '開始時間、分割時間取得
+        If cmbStartDD.SelectedIndex + 1 > Date.DaysInMonth(cmbStartYYYY.SelectedIndex + 1995, cmbStartMM.SelectedIndex + 1) Then
+            MsgBox("存在しない日付です.", MsgBoxStyle.Critical)
+            cmbStartDD.Focus()
+            Exit Sub
+        End If
         g_Preserve.StartDate = New DateTime(cmbStartYYYY.SelectedIndex + 1995, cmbStartMM.SelectedIndex + 1, cmbStartDD.SelectedIndex + 1, cmbStartHH.SelectedIndex, cmbStartNN.SelectedIndex, cmbStartSS.SelectedIndex)
         '一旦はスキップ開始時間と開始時間を同じ時間にする
         g_Preserve.SkipStartDate = g_Preserve.StartDate
@@ -1038,7 +1048,7 @@ Public Class frmMain
         stpInfo = g_Preserve(0).GetFirstMergeWaveInfo()
 
         For L1 = 1 To g_Preserve.MergeWavesesCount
-            For L2 = 2 To g_Preserve(L1 - 1).Waves.Count
+            For L2 = 1 To g_Preserve(L1 - 1).Waves.Count
                 With g_Preserve(L1 - 1).Waves.Item(L2 - 1)
                     If .CheckWaveInfoBySide(stpInfo) = False Then
                         MsgBox("他の時系列データのWaveファイルと形式が一致しませんでした." _
@@ -1456,6 +1466,11 @@ Public Class frmMain
         Next
 
         '開始時間、分割時間取得
+        If cmbStartDD.SelectedIndex + 1 > Date.DaysInMonth(cmbStartYYYY.SelectedIndex + 1995, cmbStartMM.SelectedIndex + 1) Then
+            MsgBox("存在しない日付です.", MsgBoxStyle.Critical)
+            cmbStartDD.Focus()
+            Exit Sub
+        End If
         g_Preserve.StartDate = New DateTime(cmbStartYYYY.SelectedIndex + 1995, cmbStartMM.SelectedIndex + 1, cmbStartDD.SelectedIndex + 1, cmbStartHH.SelectedIndex, cmbStartNN.SelectedIndex, cmbStartSS.SelectedIndex)
         g_Preserve.DivisionTime = New TimeSpan(cmbDivisionHH.SelectedIndex, cmbDivisionMM.SelectedIndex, cmbDivisionSS.SelectedIndex)
         '時間軸に沿ったWaveファイル数を求める
@@ -1589,7 +1604,7 @@ Public Class frmMain
             MsgBox("一覧にWaveファイルが指定されていません." _
                    , MsgBoxStyle.Critical)
             Me.cmbSameTimeWaveIndex.SelectedIndex = -1
-            Me.cmbSameTimeWaveIndex.SelectedIndex = 0
+            Me.cmbSameTimeWaveIndex.SelectedIndex = NowIndex
             Exit Sub
         End If
         'WavFomatの情報ゲット（サンプル数を得る為）
@@ -1597,7 +1612,7 @@ Public Class frmMain
             MsgBox("Waveファイルの情報が取得できませんでした." _
                    , MsgBoxStyle.Critical)
             Me.cmbSameTimeWaveIndex.SelectedIndex = -1
-            Me.cmbSameTimeWaveIndex.SelectedIndex = 0
+            Me.cmbSameTimeWaveIndex.SelectedIndex = NowIndex
             Exit Sub
         End If
         'startTimeはWavファイルの変更日時

@@ -129,18 +129,36 @@ Public Class OutputTests
                    frm.btnOk.PerformClick()
                    Assert.Equal(1, frm.lstPath.SelectedIndex)
 
-                   frm.lstPath.SetSelected(0, True)
+                   'A second series whose only file has another rate
                    frm.btnDelete.PerformClick()
                    frm.txtSameTimeWaveNum.Text = "2"
-                   DropFiles(frm, huge(0))
                    frm.cmbSameTimeWaveIndex.SelectedIndex = 1
+                   DropFiles(frm, other)
+                   Ui.Expect(Ui.Ok)
+                   frm.btnOk.PerformClick()
+                   Assert.Equal(1, frm.cmbSameTimeWaveIndex.SelectedIndex)
+
+                   frm.lstPath.SetSelected(0, True)
+                   frm.btnDelete.PerformClick()
                    DropFiles(frm, huge(1))
+                   frm.cmbSameTimeWaveIndex.SelectedIndex = 0
+                   frm.lstPath.SetSelected(0, True)
+                   frm.btnDelete.PerformClick()
+                   DropFiles(frm, huge(0))
                    frm.cmbDivisionHH.SelectedIndex = 24
                    Ui.Expect(Ui.Ok)
                    frm.btnOk.PerformClick()
+
+                   '31 April
+                   frm.cmbStartMM.SelectedIndex = 3
+                   frm.cmbStartDD.SelectedIndex = 30
+                   Ui.Expect(Ui.Ok, Ui.Ok, Ui.Ok)
+                   frm.btnOk.PerformClick()
+                   frm.btnArea.PerformClick()
+                   frm.mnuFileSave.PerformClick()
                    frm.Close()
                End Sub)
-        Assert.Equal({"Waveファイルの情報が取得できませんでした.", "Waveファイルの形式が一致しませんでした.", "Waveファイルの最大サイズ（4GB）を超えてしまいます."}, Ui.Messages)
+        Assert.Equal({"Waveファイルの情報が取得できませんでした.", "Waveファイルの形式が一致しませんでした.", "他の時系列データのWaveファイルと形式が一致しませんでした.", "Waveファイルの最大サイズ（4GB）を超えてしまいます.", "存在しない日付です.", "存在しない日付です.", "存在しない日付です."}, Ui.Messages)
         Assert.Equal(5, Directory.GetFiles(folder).Length)
     End Sub
 
