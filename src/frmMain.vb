@@ -48,10 +48,10 @@ Public Class frmMain
     Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
         'ファイルに保存
-        Dim DtFillHaich As String = My.Application.Info.DirectoryPath & "\JalvaLor.dt4"
+        Dim DtFilePath As String = My.Application.Info.DirectoryPath & "\JalvaLor.dt4"
         ' Settings are saved to JalvaLor.dt4 in the program folder on every close, so the next
         ' Load starts where this session ended.
-        g_Preserve.FileWrite(DtFillHaich)
+        g_Preserve.FileWrite(DtFilePath)
 
     End Sub
 #End Region
@@ -61,12 +61,12 @@ Public Class frmMain
 
         errListIndex = 0
         Dim L1 As Integer
-        Dim DtFillHaich As String = My.Application.Info.DirectoryPath & "\JalvaLor.dt4"
+        Dim DtFilePath As String = My.Application.Info.DirectoryPath & "\JalvaLor.dt4"
 
         g_Preserve = New Preserve
         ' If the stored settings cannot be read, a fresh Preserve replaces whatever FileRead left
         ' partly filled.
-        If g_Preserve.FileRead(DtFillHaich) = False Then
+        If g_Preserve.FileRead(DtFilePath) = False Then
             g_Preserve = New Preserve
         End If
         ' No series is shown yet, so the first combo selection must not save txtCH into any
@@ -1342,7 +1342,7 @@ Public Class frmMain
         '=============================================================================
 
         Dim mpreserve As New Preserve
-        Dim DtFillHaich As String
+        Dim DtFilePath As String
         With OpenFileDialog1
             .CheckFileExists = True
             .ShowReadOnly = True
@@ -1360,7 +1360,7 @@ Public Class frmMain
             End If
 
             If .ShowDialog = DialogResult.OK Then
-                DtFillHaich = My.Application.Info.DirectoryPath & "\JalvaLor.dt3"
+                DtFilePath = My.Application.Info.DirectoryPath & "\JalvaLor.dt3"
                 If mpreserve.FileRead(OpenFileDialog1.FileName) = False Then
 
                     mpreserve = Nothing
