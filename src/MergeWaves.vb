@@ -15,12 +15,12 @@
 
     Public ReadOnly Property Waves() As List(Of MergeWave)
         Get
-            Return CType(m_MergeWaves, List(Of MergeWave))
+            Return m_MergeWaves
         End Get
     End Property
     Public Property Ches() As List(Of Integer)
         Get
-            Return CType(m_Ches, List(Of Integer))
+            Return m_Ches
         End Get
         Set(ByVal Value As List(Of Integer))
             m_Ches = Value
@@ -29,7 +29,7 @@
 
     Public Property WorkStartDate() As Date
         Get
-            Return CType(m_WorkStartDate, Date)
+            Return m_WorkStartDate
         End Get
         Set(ByVal Value As Date)
             m_WorkStartDate = Value
